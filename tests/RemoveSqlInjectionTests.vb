@@ -1,0 +1,16 @@
+Public Class RemoveSqlInjectionTests
+
+    <Fact>
+    Public Sub RetiraSQLInjectionDoublesQuotesAndStripsKeywords()
+        Dim Remove As New RemoveSqlInjection()
+        Assert.Equal("a''  b  c>", Remove.RetiraSQLInjection("a' SeLeCt b -- c UNION <script>"))
+    End Sub
+
+    <Fact>
+    Public Sub RetiraSQLInjectionGivesEmptyForEmptyText()
+        Dim Remove As New RemoveSqlInjection()
+        Assert.Equal("", Remove.RetiraSQLInjection(""))
+        Assert.Equal("", Remove.RetiraSQLInjection(Nothing))
+    End Sub
+
+End Class
