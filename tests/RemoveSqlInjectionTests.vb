@@ -4,6 +4,8 @@ Public Class RemoveSqlInjectionTests
     Public Sub RetiraSQLInjectionDoublesQuotesAndStripsKeywords()
         Dim Remove As New RemoveSqlInjection()
         Assert.Equal("a''  b  c>", Remove.RetiraSQLInjection("a' SeLeCt b -- c UNION <script>"))
+        Assert.Equal("abc", Remove.RetiraSQLInjection("a union b UNION c"))
+        Assert.Equal("a  b", Remove.RetiraSQLInjection("a SELSELECTECT b"))
     End Sub
 
     <Fact>
